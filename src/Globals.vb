@@ -115,11 +115,11 @@ Module Globals
     Public PwrTblPwrLvl(13) As Double       'Don't Care
     Public PwrTblPot(5, 13) As Integer      'Don't Care ?
     '----------------------------------------------------------------------
-    Public inBuf(9216) As Byte
     ''' <summary>
     ''' VB array bounds are inclusive, so inBuf and outBuf hold 9217 bytes each (0 to 9216). The
     ''' same +1 applies to every array here: Srec_image(45000, 3) holds 45001 x 4 = 180004 bytes.
     ''' </summary>
+    Public inBuf(9216) As Byte
     Public outBuf(9216) As Byte
     Public EEString As String
     '----------------------------------------------------------------------
@@ -133,10 +133,10 @@ Module Globals
     Public tcMainIndex As Integer
 
     '----------------------------------FIPS
-    Public Key_image(32) As Byte                                'DTXM contains 1?
     ''' <summary>
     ''' Key_image(32) holds 33 bytes, indices 0 to 32.
     ''' </summary>
+    Public Key_image(32) As Byte                                'DTXM contains 1?
     Public Keystr As String                                     'DTXM contains 1?
     Public CRC32str As String                                   'DTXM contains 1?
     Public Srec_image(45000, 3) As Byte                         'DTXM contains 1?
@@ -616,14 +616,6 @@ Module Globals
     Public Const BAUD_RATE As Integer = &H17D
     '                                                                                               Exactly the same as the DTXM   
     '-------------------------------------------------------------------------ctcssvalues dqc and factory
-    Public CTCSS_DQCvalue As Object = New Integer() {0, 201, 202, 203, 204, 205, 206, 207, 208, 209, 210, 211, 212, 213, 214, 215, 216, 217, 218, 219,
-        220, 221, 222, 223, 224, 225, 226, 227, 228, 229, 230, 231, 232, 233, 234, 235, 236, 237, 238, 239,
-        241, 242, 243, 244, 0, 245, 246, 247, 248, 249, 250, 251, 1, 2, 3, 4, 5, 0, 6, 7,
-        8, 1, 9, 10, 11, 12, 13, 14, 15, 16, 17, 2, 18, 19, 20, 21, 22, 3, 23, 24,
-        25, 26, 27, 28, 29, 30, 4, 31, 5, 32, 33, 34, 35, 6, 36, 7, 8, 37, 38, 39,
-        9, 40, 10, 41, 42, 43, 11, 44, 12, 45, 46, 47, 13, 48, 49, 50, 51, 52, 53, 54,
-        55, 56, 57, 14, 15, 16, 17, 18, 58, 59, 60, 61, 62, 63, 19, 64, 65, 66, 67, 68,
-        69, 70, 71, 72, 20, 73, 74, 75, 76, 77, 78, 79, 80, 81, 82, 83}
     ''' <summary>
     ''' CTCSS_DQCvalue has 156 entries (0 to 155). It holds 0 at indices 0, 44 and 57, and values 1
     ''' to 20 appear twice in it. CustonDQCvalue and CustonDQCIndex are parallel, with 21 entries
@@ -632,6 +624,14 @@ Module Globals
     ''' Inserting, removing or reordering an entry in any of the three arrays breaks that link. All
     ''' three are declared As Object, so indexing them is late-bound at runtime.
     ''' </summary>
+    Public CTCSS_DQCvalue As Object = New Integer() {0, 201, 202, 203, 204, 205, 206, 207, 208, 209, 210, 211, 212, 213, 214, 215, 216, 217, 218, 219,
+        220, 221, 222, 223, 224, 225, 226, 227, 228, 229, 230, 231, 232, 233, 234, 235, 236, 237, 238, 239,
+        241, 242, 243, 244, 0, 245, 246, 247, 248, 249, 250, 251, 1, 2, 3, 4, 5, 0, 6, 7,
+        8, 1, 9, 10, 11, 12, 13, 14, 15, 16, 17, 2, 18, 19, 20, 21, 22, 3, 23, 24,
+        25, 26, 27, 28, 29, 30, 4, 31, 5, 32, 33, 34, 35, 6, 36, 7, 8, 37, 38, 39,
+        9, 40, 10, 41, 42, 43, 11, 44, 12, 45, 46, 47, 13, 48, 49, 50, 51, 52, 53, 54,
+        55, 56, 57, 14, 15, 16, 17, 18, 58, 59, 60, 61, 62, 63, 19, 64, 65, 66, 67, 68,
+        69, 70, 71, 72, 20, 73, 74, 75, 76, 77, 78, 79, 80, 81, 82, 83}
     Public CustonDQCvalue As Object = New Integer() {36, 53, 122, 145, 212, 225, 246, 252, 255, 266, 274, 325, 332, 356, 446, 452, 454, 455, 462, 523, 645}
     Public CustonDQCIndex As Object = New Integer() {57, 61, 71, 77, 86, 88, 93, 95, 96, 100, 102, 106, 108, 112, 123, 124, 125, 126, 127, 134, 144}
     Public Const END_OF_DATA As Integer = &H68C
@@ -653,11 +653,11 @@ Module Globals
     Public Password As String
 
     '-------------------------------------------------------------------------
-    Public Const TX As Integer = -1
     ''' <summary>
     ''' TX equals CInt(True) (-1) and RX equals CInt(False) (0), so a Boolean converted to Integer
     ''' lands on one of them. UHF_BAND and VHF_BAND use 1 and 0 instead.
     ''' </summary>
+    Public Const TX As Integer = -1
     Public Const RX As Integer = &H0
     Public Const UHF_BAND As Integer = &H1
     Public Const VHF_BAND As Integer = &H0
