@@ -13,19 +13,11 @@ Module Program
         Console.WriteLine("Protocol byte 11 is " & CType(CByte(11), ModeProtocols).ToString())
         Console.WriteLine("Custom DQC 5: code " & CustonDQCvalue(5) & ", tone table position " & CustonDQCIndex(5) &
                           ", which holds " & CTCSS_DQCvalue(CustonDQCIndex(5)))
-        SetRadioFilter()
-        Console.WriteLine("OpenFileDialog1.Filter read back: " & ReadFilter())
+        OpenFileDialog1.Filter = "Radio files (*.dat)|*.dat"
+        Console.WriteLine("OpenFileDialog1.Filter read back: " & OpenFileDialog1.Filter)
         IniData.ComPort = 1
         TempIniData = IniData
         TempIniData.ComPort = 2
         Console.WriteLine("IniData.ComPort " & IniData.ComPort & ", TempIniData.ComPort " & TempIniData.ComPort)
     End Sub
-
-    Private Sub SetRadioFilter()
-        OpenFileDialog1.Filter = "Radio files (*.dat)|*.dat"
-    End Sub
-
-    Private Function ReadFilter() As String
-        Return OpenFileDialog1.Filter
-    End Function
 End Module
