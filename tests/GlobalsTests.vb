@@ -19,16 +19,12 @@ Public Class GlobalsTests
         Assert.Equal(9217, outBuf.Length)
     End Sub
 
-    Private Sub LeaveOnOpenDialog()
+    <Fact>
+    Public Sub SharedDialogsKeepWhatOneCallerLeftAndOpen()
         OpenFileDialog1.Filter = "Radio files (*.dat)|*.dat"
         OpenFileDialog1.InitialDirectory = MyPath
         OpenFileDialog1.FileName = "radio.dat"
         SaveFileDialog1.Filter = "Text files (*.txt)|*.txt"
-    End Sub
-
-    <Fact>
-    Public Sub SharedDialogsKeepWhatOneCallerLeftAndOpen()
-        LeaveOnOpenDialog()
         Assert.Equal("Radio files (*.dat)|*.dat", OpenFileDialog1.Filter)
         Assert.Equal(MyPath, OpenFileDialog1.InitialDirectory)
         Assert.Equal("radio.dat", OpenFileDialog1.FileName)
